@@ -19,6 +19,29 @@ Public Class MainForm
     Public Sub New()
         InitializeComponent()
         AddHandler NewBtn1.Click, AddressOf Button1_Click
+        AddHandler MyRule.ReturnDo, AddressOf MyRule_ReturnDo
+        AddHandler MyRule.MyEvent, AddressOf MyRule_MyEvent
+    End Sub
+    Private Sub Button1_Click(ByVal sender As Object, ByVal e As EventArgs) '开始 / 暂停 / 继续
+        Select Case NewBtn1._MyLabelT
+            Case "开始"
+                MyRule._Rule = MytextBox1._text
+                MyRule._Suff = MyComo1._selDo
+                MyRule._AppIsRun = True
+                MyDelegate = New ThreadStart(AddressOf MyRule.DoRule)
+                MyThread = New Thread(MyDelegate) With {.IsBackground = True}
+                MyThread.Start()
+                NewBtn1._bIco = My.Resources.playback_pause_icon_16
+                NewBtn1._MyLabelT = "暂停"
+            Case "暂停"
+                MyRule._RulePause = True
+                NewBtn1._bIco = My.Resources.playback_play_icon_16
+                NewBtn1._MyLabelT = "继续"
+            Case "继续"
+                MyRule._RulePause = False
+                NewBtn1._bIco = My.Resources.playback_pause_icon_16
+                NewBtn1._MyLabelT = "暂停"
+        End Select
     End Sub
 
     Private Sub MainForm_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
@@ -155,7 +178,7 @@ Public Class MainForm
             Select Case lab
                 Case "FreeRule_name"
                     theBg._SetTit = str ' 标题
-                Case "FreeRule_name"
+                Case "FreeRule_url"
                     WebBox1._Url = str '网页
                 Case "DoReg_Page"
                     DoReg_Page = str 'DoReg_Page 

@@ -13,11 +13,35 @@ Public Class MainForm
     Private MyDelegate As System.Threading.ThreadStart
     Private MyThread As System.Threading.Thread
 
-    Private MyRule As DoLib.RuleDoth
+    Private MyRule As New DoLib.RuleDoth
 
     Public Sub New()
         InitializeComponent()
         AddHandler NewBtn1.Click, AddressOf Button1_Click
+        AddHandler MyRule.ReturnDo, AddressOf MyRule_ReturnDo
+        AddHandler MyRule.MyEvent, AddressOf MyRule_MyEvent
+    End Sub
+
+    Private Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        Select Case NewBtn1._MyLabelT
+            Case "开始"
+                MyRule._Rule = MytextBox1._text
+                MyRule._Suff = MyComo1._selDo
+                MyRule._AppIsRun = True
+                MyDelegate = New System.Threading.ThreadStart(AddressOf MyRule.DoRule)
+                MyThread = New System.Threading.Thread(MyDelegate) With {.IsBackground = True}
+                MyThread.Start()
+                NewBtn1._bIco = My.Resources.playback_pause_icon_16
+                NewBtn1._MyLabelT = "暂停"
+            Case "暂停"
+                MyRule._RulePause = True
+                NewBtn1._bIco = My.Resources.playback_play_icon_16
+                NewBtn1._MyLabelT = "继续"
+            Case "继续"
+                MyRule._RulePause = False
+                NewBtn1._bIco = My.Resources.playback_pause_icon_16
+                NewBtn1._MyLabelT = "暂停"
+        End Select
     End Sub
 
     Private Sub MainForm_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
