@@ -41,7 +41,8 @@ Namespace DoLib
                 Return re
             End Try
             If answer.Trim() = "" Then Return re
-            If NoMatch.Any(Function(m) answer.ToLower().Contains(m)) Then
+            Dim low As String = answer.ToLower()
+            If NoMatch.Any(Function(m) low.Contains(m)) Then
                 re.IsReg = "未被注册"
                 Return re
             End If
