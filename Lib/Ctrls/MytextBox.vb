@@ -9,7 +9,6 @@ Namespace Ctrls
 
         Public Sub New()
             Controls.AddRange({Hint, Box, Ico})
-            Hint.BringToFront()
         End Sub
 
         ''' <summary>文字</summary>
