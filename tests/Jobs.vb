@@ -23,9 +23,7 @@ Public Class Jobs
     <Theory, InlineData("RuleDo"), InlineData("RuleDoVip")>
     Public Sub Run_SortsEachDomainIntoRegisteredOrFree(ByVal edition As String)
         Using f As Form = Open(edition)
-            Find(Of Ctrls.MytextBox)(f, "MytextBox1")._text = "[CS,QH]0[数字]"
-            Dim btn As Ctrls.newBtn = Find(Of Ctrls.newBtn)(f, "NewBtn1")
-            Press(btn)
+            Dim btn As Ctrls.newBtn = Start(f, "[CS,QH]0[数字]")
             Assert.Equal("暂停", btn._MyLabelT)
             Assert.True(Until(Function() btn._MyLabelT = "开始"))
             Assert.Equal("进度：已查询20条，已注册3个，未注册17个", Find(Of Label)(f, "Label1").Text)
@@ -37,8 +35,7 @@ Public Class Jobs
     <Theory, InlineData("RuleDo"), InlineData("RuleDoVip")>
     Public Sub Save_WritesTitlesAndRowsToTheChosenFile(ByVal edition As String)
         Using f As Form = Open(edition)
-            Find(Of Ctrls.MytextBox)(f, "MytextBox1")._text = "CS0[0,1]"
-            Press(Find(Of Control)(f, "NewBtn1"))
+            Start(f, "CS0[0,1]")
             Assert.True(Until(Function() Rows(f, 1).Items.Count = 2))
             Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString() & ".csv"), proposed As String = ""
             Dim t As New Timer With {.Interval = 200}
@@ -79,10 +76,8 @@ Public Class Jobs
     <Theory, InlineData("RuleDo"), InlineData("RuleDoVip")>
     Public Sub Pause_HoldsTheRunUntilGoOn(ByVal edition As String)
         Using f As Form = Open(edition)
-            Find(Of Ctrls.MytextBox)(f, "MytextBox1")._text = "[全部][数字]"
-            Dim btn As Ctrls.newBtn = Find(Of Ctrls.newBtn)(f, "NewBtn1")
+            Dim btn As Ctrls.newBtn = Start(f, "[全部][数字]")
             Dim done As Func(Of Integer) = Function() Rows(f, 1).Items.Count + Rows(f, 2).Items.Count
-            Press(btn)
             Press(btn)
             Assert.Equal("继续", btn._MyLabelT)
             Until(Function() False, 0.5)
@@ -100,9 +95,7 @@ Public Class Jobs
     <Theory, InlineData("RuleDo"), InlineData("RuleDoVip")>
     Public Sub End_StopsTheRunAfterTheCurrentLookup(ByVal edition As String)
         Using f As Form = Open(edition)
-            Find(Of Ctrls.MytextBox)(f, "MytextBox1")._text = "[全部][数字]"
-            Dim btn As Ctrls.newBtn = Find(Of Ctrls.newBtn)(f, "NewBtn1")
-            Press(btn)
+            Dim btn As Ctrls.newBtn = Start(f, "[全部][数字]")
             Press(Find(Of Control)(f, "NewBtn3"))
             Assert.True(Until(Function() btn._MyLabelT = "开始"))
             Until(Function() False, 0.5)
@@ -117,8 +110,7 @@ Public Class Jobs
         IO.File.WriteAllText(script, "echo ""$1"" > " & opened)
         Environment.SetEnvironmentVariable("BROWSER", "sh " & script)
         Using f As Form = Open(edition)
-            Find(Of Ctrls.MytextBox)(f, "MytextBox1")._text = "CS02"
-            Press(Find(Of Control)(f, "NewBtn1"))
+            Start(f, "CS02")
             Assert.True(Until(Function() Rows(f, 2).Items.Count = 1))
             Dim cell As Drawing.Rectangle = Rows(f, 2).Items(0).SubItems(3).Bounds
             Raise(Rows(f, 2), "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, cell.X + 5, cell.Y + 5, 0))

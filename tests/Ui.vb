@@ -48,6 +48,13 @@ Public Module Ui
         Return CType(f.Controls.Find(name, True)(0), T)
     End Function
 
+    ''' <summary>Types the pattern and clicks 开始; gives back that button.</summary>
+    Public Function Start(ByVal f As Form, ByVal pattern As String) As Ctrls.newBtn
+        Find(Of Ctrls.MytextBox)(f, "MytextBox1")._text = pattern
+        Start = Find(Of Ctrls.newBtn)(f, "NewBtn1")
+        Press(Start)
+    End Function
+
     ''' <summary>Every control inside c, at any depth.</summary>
     Public Function All(ByVal c As Control) As IEnumerable(Of Control)
         Return c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(All(x)))
