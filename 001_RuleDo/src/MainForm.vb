@@ -65,7 +65,7 @@ Public Class MainForm
                 .ForeColor = Color.Blue
                 .Text = fArr(i)
                 .AutoSize = True
-                .Font = New Font(Me.Font.Style, 9)
+                .Font = New Font(Me.Font.FontFamily, 9)
                 .Margin = New Padding(3)
                 .Tag = .Name + .Text
             End With
