@@ -50,7 +50,7 @@ Public Class MainForm
         Catch ex As Exception
         End Try
     End Sub
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub MainForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.MaximizedBounds = Screen.PrimaryScreen.WorkingArea '是自大化不遮挡任务栏
         theBg = New MoluForm.FormSet(Me, True, Me.Text, True)
         NewListView1.AddTit("序号|域名|查询结果|注册时间|更新时间|到期时间")
@@ -139,7 +139,7 @@ Public Class MainForm
             ex = Nothing
         End Try
     End Sub
-    Private Sub ListViewNF2_ItemSelect(ByVal d As DoInfo, ByVal NowAct As String) Handles NewListView2.ItemSelect
+    Private Sub NewListView2_ItemSelect(ByVal d As DoInfo, ByVal NowAct As String) Handles NewListView2.ItemSelect
         If NowAct = "点击注册" Then
             ' The link is DoReg_Page with the domain name appended; DoReg_Page can be replaced
             ' when the parameter file is read.

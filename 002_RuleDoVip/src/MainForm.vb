@@ -56,7 +56,7 @@ Public Class MainForm
 
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub MainForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Text = Soft_Name
 
         Me.MaximizedBounds = Screen.PrimaryScreen.WorkingArea
@@ -152,7 +152,7 @@ Public Class MainForm
         End Try
     End Sub
 
-    Private Sub ListViewNF2_ItemSelect(ByVal d As DoLib.DoInfo, ByVal NowAct As String) Handles NewListView2.ItemSelect
+    Private Sub NewListView2_ItemSelect(ByVal d As DoLib.DoInfo, ByVal NowAct As String) Handles NewListView2.ItemSelect
         If NowAct = "点击注册" Then
             OpenUrl(PublicVale.DoReg_Page & d.Dname & "&userid=" & PublicVale.Userid & "&password=" & PublicVale.PassWord)
         End If
