@@ -72,25 +72,21 @@ Public Class MainForm
             LabBox.Controls.Add(newLab)
         Next
         MytextBox1._text = "[CS,QH,IT,PC][数字][数字]"
-        Dim dm As New domain
-        Dim sDo As String = "COM,NET,INFO,ORG"
-        MyComo1._CmList = sDo
+        MyComo1._CmList = "COM,NET,INFO,ORG"
         getPara()
     End Sub
     Private Sub newLab_Click(ByVal sender As Object, ByVal e As System.EventArgs)
 
-        Dim li As Label = CType(sender, Label)
-        Dim mText As String = li.Text
+        Dim mText As String = CType(sender, Label).Text
         ' InStr gives 0 when not found, so any label whose text contains "清除" empties the pattern.
         If InStr(mText, "清除") Then
             MytextBox1._text = ""
             Exit Sub
         End If
-        Dim s As String = MytextBox1._text
         ' Only bracketed tags are appended; the leading "快捷标签:" label has no "[" and does nothing
         ' on click.
         If InStr(mText, "[") Then
-            MytextBox1._text = s & mText
+            MytextBox1._text &= mText
         End If
     End Sub
     Private Sub MyRule_ReturnDo(ByVal re As DoInfo) '解析返回 单个
@@ -169,9 +165,8 @@ Public Class MainForm
         tht1.Start()
     End Sub
     Private Sub GetAll_MyReturn(ByVal lab As String, ByVal re As String)
-        Dim The As New SetTxt(AddressOf SetTxtBox)
         ' MyReturn may be raised on that thread, so SetTxtBox is run on the UI thread.
-        Me.Invoke(The, lab, re)
+        Me.Invoke(New SetTxt(AddressOf SetTxtBox), lab, re)
     End Sub
     Private Sub SetTxtBox(ByVal lab As String, ByVal str As String)
         Try

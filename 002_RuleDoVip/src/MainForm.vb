@@ -83,9 +83,7 @@ Public Class MainForm
 
         MytextBox1._text = "[CS,QH,IT,PC][数字][数字]"
 
-        Dim MyDo As New DoLib.domain, MyDomain As String = MyDo.SuffStr()
-        MyDomain = MyDomain.Replace("|", ",")
-        MyComo1._CmList = MyDomain
+        MyComo1._CmList = New DoLib.domain().SuffStr().Replace("|", ",")
     End Sub
 
     Private Sub newLab_Click(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -94,9 +92,8 @@ Public Class MainForm
         If InStr(Re, "清除") <> 0 Then
             MytextBox1._text = ""
         Else
-            Dim NowValue As String = MytextBox1._text
             If InStr(Re, "[") <> 0 Then
-                MytextBox1._text = NowValue & Re
+                MytextBox1._text &= Re
             End If
         End If
     End Sub
