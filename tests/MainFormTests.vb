@@ -1,8 +1,8 @@
 Imports Xunit
 
-''' <summary>One test a job, through each main window as the program starts it.</summary>
+''' <summary>What a user does in each main window, as the program starts it.</summary>
 <Collection("stub")>
-Public Class Jobs
+Public Class MainFormTests
     <Theory, InlineData("RuleDo"), InlineData("RuleDoVip")>
     Public Sub Start_ShowsTitleColumnsTagsPatternAndSuffixes(ByVal edition As String)
         Dim free As Boolean = edition = "RuleDo"
